@@ -1,9 +1,9 @@
 ' Builds a plain-text error report when the dialog is constructed, shows it read-only, and on
 ' request sends it to the report URL on a background thread while an overlay panel covers the
 ' form. The worker puts the application name, version and report text into a query string, reads a
-' pipe-separated reply, and reports the outcome through two delegates: one sets the status label,
-' the other turns the overlay into its finished state. Closing the form aborts the worker if one
-' was started.
+' pipe-separated reply, and reports the outcome through two delegates, run on the UI thread by
+' BeginInvoke: one sets the status label, the other turns the overlay into its finished state.
+' Closing the form aborts the worker if one was started.
 Imports System.Net
 
 Public Class SendReportDialog
@@ -83,43 +83,44 @@ Public Class SendReportDialog
             Me.Refresh()
 
             _thr = New Threading.Thread(AddressOf Me.SendReportThread)
-            _thr.Start()
+            _thr.Start(Me.TextBoxException.Text)
         Catch
 
         End Try
     End Sub
 
-    Private Sub SendReportThread()
+    Private Sub SendReportThread(ByVal report As Object)
         Try
             Dim client As System.Net.WebClient
             Dim str As String
             Try
                 Threading.Thread.Sleep(1000)
                 client = New System.Net.WebClient()
-                str = client.DownloadString(_URL & "?a=" & Web.HttpUtility.UrlEncode(_appName) & "&v=" & Web.HttpUtility.UrlEncode(_appVersion.ToString) & "&e=" & Web.HttpUtility.UrlEncode(Me.TextBoxException.Text))
+                str = client.DownloadString(_URL & "?a=" & Web.HttpUtility.UrlEncode(_appName) & "&v=" & Web.HttpUtility.UrlEncode(_appVersion.ToString) & "&e=" & Web.HttpUtility.UrlEncode(CStr(report)))
 
                 ' The reply must look like "STATUS|detail". "success|ok" counts as success because
                 ' of ToUpper, "FAILURE|Bad input" shows "Details: Bad input", "OK|x" gives (1), a
                 ' reply with no pipe gives (2), and any exception gives (3).
                 If str.Split(New Char() {"|"c}).Length >= 2 Then
                     If str.Split(New Char() {"|"c})(0).ToUpper = "SUCCESS" Then
-                        delUpdateLabel.Invoke("Error Report Successfully Transmitted" & vbNewLine & vbNewLine & "Thank you!")
+                        Me.BeginInvoke(delUpdateLabel, "Error Report Successfully Transmitted" & vbNewLine & vbNewLine & "Thank you!")
                     ElseIf str.Split(New Char() {"|"c})(0).ToUpper = "FAILURE" Then
-                        delUpdateLabel.Invoke("Failed to Send Error Report" & vbNewLine & "Details: " & str.Split(New Char() {"|"c})(1))
+                        Me.BeginInvoke(delUpdateLabel, "Failed to Send Error Report" & vbNewLine & "Details: " & str.Split(New Char() {"|"c})(1))
                     Else
-                        delUpdateLabel.Invoke("Failed to Send Error Report" & vbNewLine & "Details: Communications Failure (1)")
+                        Me.BeginInvoke(delUpdateLabel, "Failed to Send Error Report" & vbNewLine & "Details: Communications Failure (1)")
                     End If
                 Else
-                    delUpdateLabel.Invoke("Failed to Send Error Report" & vbNewLine & "Details: Communications Failure (2)")
+                    Me.BeginInvoke(delUpdateLabel, "Failed to Send Error Report" & vbNewLine & "Details: Communications Failure (2)")
                 End If
             Catch abEx As Threading.ThreadAbortException
                 Return
             Catch
-                delUpdateLabel.Invoke("Failed to Send Error Report" & vbNewLine & "Details: Communications Failure (3)")
+                Me.BeginInvoke(delUpdateLabel, "Failed to Send Error Report" & vbNewLine & "Details: Communications Failure (3)")
             End Try
         Finally
-            ' Runs on every exit from the outer Try, including the abort return.
-            delClose.Invoke()
+            ' Runs on every exit from the outer Try, including the abort return, when closing may
+            ' already have destroyed the form's handle.
+            If Me.IsHandleCreated Then Me.BeginInvoke(delClose)
         End Try
     End Sub
 

@@ -98,8 +98,11 @@ Public Class SendReportDialogTests
 
     <Test>
     Public Sub SendDeliversTheReportAndShowsSuccess()
+        ' With the check on, a control touched from the worker thread throws.
+        Control.CheckForIllegalCrossThreadCalls = True
         Using server As New ReportListener("success|3"), dialog = Open(server.URL, Chained(), {})
             Dim status As String = Send(dialog)
+            Control.CheckForIllegalCrossThreadCalls = False
             Assert.That(server.Query("a"), [Is].EqualTo("TestApp"))
             Assert.That(server.Query("v"), [Is].EqualTo("1.2.3.4"))
             Assert.That(server.Query("e"), [Is].EqualTo(Find(dialog, "TextBoxException").Text))
