@@ -12,7 +12,7 @@ Public Class SendReportDialog
     Dim _appVersion As Version
     Dim _thr As Threading.Thread = Nothing
     Dim delUpdateLabel As UpdateStatusLabelDelegate = AddressOf UpdateStatusLabel
-    Dim delClose As CloseWindowDelegate = AddressOf CloseWindow
+    Dim delShowSendFinished As CloseWindowDelegate = AddressOf ShowSendFinished
 
 
     Public Sub New(ByVal reportURL As String, ByVal appName As String, _
@@ -120,7 +120,7 @@ Public Class SendReportDialog
         Finally
             ' Runs on every exit from the outer Try, including the abort return, when closing may
             ' already have destroyed the form's handle.
-            If Me.IsHandleCreated Then Me.BeginInvoke(delClose)
+            If Me.IsHandleCreated Then Me.BeginInvoke(delShowSendFinished)
         End Try
     End Sub
 
@@ -141,10 +141,10 @@ Public Class SendReportDialog
 
     Public Delegate Sub CloseWindowDelegate()
     ''' <summary>
-    ''' Leaves the form open: it stops the marquee, restores the cursor and relabels Cancel as
-    ''' Close, and that button still closes the form.
+    ''' Stops the marquee, restores the cursor and relabels Cancel as Close; the form stays open
+    ''' until that button closes it.
     ''' </summary>
-    Private Sub CloseWindow()
+    Private Sub ShowSendFinished()
         Me.ProgressBarSending.Style = ProgressBarStyle.Blocks
         Me.ProgressBarSending.Value = 0
         Me.PanelSending.Cursor = Cursors.Arrow
